@@ -16,14 +16,10 @@ Module MD
     End Sub
     Function openkey(ByVal path As String) As RegistryKey
         ' path starts with the hive's name; the key is opened for writing, Nothing if it is absent.
-        Dim hive As RegistryKey
-        Select Case path.Substring(0, path.IndexOf("\"))
-            Case "HKEY_CURRENT_USER"
-                hive = Registry.CurrentUser
-            Case Else
-                hive = Registry.LocalMachine
-        End Select
-        Return hive.OpenSubKey(path.Substring(path.IndexOf("\") + 1), True)
+        Dim i As Integer = path.IndexOf("\")
+        Dim hive As RegistryKey = Registry.LocalMachine
+        If path.Substring(0, i) = "HKEY_CURRENT_USER" Then hive = Registry.CurrentUser
+        Return hive.OpenSubKey(path.Substring(i + 1), True)
     End Function
     Sub delkeytree(ByVal path As String)
         Dim i As Integer = path.LastIndexOf("\")

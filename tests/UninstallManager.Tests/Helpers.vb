@@ -27,7 +27,7 @@ Module Helpers
         Registry.LocalMachine.CreateSubKey(products & "\" & name).SetValue("ProductName", product)
     End Sub
 
-    ' The rows' names in order; Mono sorts a list only once its tab has been shown.
+    ' The rows' names, sorted here: Mono sorts a list only once its tab has been shown.
     Function names(ByVal lv As ListView) As String()
         Return lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n).ToArray
     End Function
