@@ -23,7 +23,9 @@ Module MD
     End Function
     Sub delkeytree(ByVal path As String)
         Dim i As Integer = path.LastIndexOf("\")
-        openkey(path.Substring(0, i)).DeleteSubKeyTree(path.Substring(i + 1))
+        Using parent As RegistryKey = openkey(path.Substring(0, i))
+            parent.DeleteSubKeyTree(path.Substring(i + 1))
+        End Using
     End Sub
     Function geticon(ByVal value As String) As Icon
         ' A DisplayIcon or ProductIcon value: a file path, maybe quoted, maybe with ",index".
@@ -36,16 +38,16 @@ Module MD
     Function loadgeneralword() As String()
         ' The [GENERAL] section of the language file: one word a line, up to an empty line.
         Dim words As New List(Of String)
-        Dim sr As System.IO.StreamReader = System.IO.File.OpenText(My.Application.Info.DirectoryPath & "\" & "language" & "\" & language & ".txt")
-        Do While sr.ReadLine.ToUpper <> "[GENERAL]"
+        Using sr As System.IO.StreamReader = System.IO.File.OpenText(My.Application.Info.DirectoryPath & "\" & "language" & "\" & language & ".txt")
+            Do While sr.ReadLine.ToUpper <> "[GENERAL]"
 
-        Loop
-        Dim line As String = sr.ReadLine
-        Do While line <> ""
-            words.Add(line.Replace("{ENTER}", vbNewLine))
-            line = sr.ReadLine
-        Loop
-        sr.Close()
+            Loop
+            Dim line As String = sr.ReadLine
+            Do While line <> ""
+                words.Add(line.Replace("{ENTER}", vbNewLine))
+                line = sr.ReadLine
+            Loop
+        End Using
         Return words.ToArray
     End Function
 End Module

@@ -21,21 +21,21 @@ Public Class Uninstall
         End If
     End Sub
     Sub loadlanguage()
-        Dim sr As System.IO.StreamReader = System.IO.File.OpenText(My.Application.Info.DirectoryPath & "\" & "language" & "\" & MD.language & ".txt")
-        ' Reads past every line until the [UNINSTALL] header, matched case-insensitively. If the
-        ' file has no such header, the read runs off the end and throws, and the Load handler
-        ' shows that message.
-        Do While sr.ReadLine.ToUpper <> "[UNINSTALL]"
+        Using sr As System.IO.StreamReader = System.IO.File.OpenText(My.Application.Info.DirectoryPath & "\" & "language" & "\" & MD.language & ".txt")
+            ' Reads past every line until the [UNINSTALL] header, matched case-insensitively. If the
+            ' file has no such header, the read runs off the end and throws, and the Load handler
+            ' shows that message.
+            Do While sr.ReadLine.ToUpper <> "[UNINSTALL]"
 
-        Loop
-        ' After the header, one line is skipped. The next three lines are taken in fixed order:
-        ' the command column title, the uninstall button text and the help text. {ENTER} in each
-        ' becomes a line break.
-        sr.ReadLine()
-        LV1.Columns(1).Text = sr.ReadLine.Replace("{ENTER}", vbNewLine)
-        Butuninstall.Text = sr.ReadLine.Replace("{ENTER}", vbNewLine)
-        help = sr.ReadLine.Replace("{ENTER}", vbNewLine)
-        sr.Close()
+            Loop
+            ' After the header, one line is skipped. The next three lines are taken in fixed order:
+            ' the command column title, the uninstall button text and the help text. {ENTER} in each
+            ' becomes a line break.
+            sr.ReadLine()
+            LV1.Columns(1).Text = sr.ReadLine.Replace("{ENTER}", vbNewLine)
+            Butuninstall.Text = sr.ReadLine.Replace("{ENTER}", vbNewLine)
+            help = sr.ReadLine.Replace("{ENTER}", vbNewLine)
+        End Using
         Dim arr() As String
         arr = MD.loadgeneralword()
         ' Fixed positions in the shared word list: 13 is OK, 17 is refresh, 6 is delete and 0 is
@@ -49,8 +49,9 @@ Public Class Uninstall
     Private Sub detect1()
         LV1.Items.Clear()
         Dim icon As String
+        Dim mainkey As RegistryKey = MD.openkey(key1)
         Dim subkey As RegistryKey
-        For Each kname As String In MD.openkey(key1).GetSubKeyNames
+        For Each kname As String In mainkey.GetSubKeyNames
             ' The full key path is kept in sub-item 2 so that edit and delete can reopen the key
             ' without a search. LV2 keeps it in sub-item 1 instead.
             kname = key1 & "\" & kname
@@ -66,7 +67,9 @@ Public Class Uninstall
                 IL.Images.Add(icon, MD.geticon(icon))
                 item.ImageKey = icon
             End If
+            subkey.Close()
         Next
+        mainkey.Close()
     End Sub
     Private Sub detect2()
         LV2.Items.Clear()
@@ -85,7 +88,9 @@ Public Class Uninstall
                 icon = subkey.GetValue("ProductIcon", "df")
                 IL.Images.Add(icon, MD.geticon(icon))
                 item.ImageKey = icon
+                subkey.Close()
             Next
+            mainkey.Close()
         End If
         mainkey = MD.openkey(key3)
         If Not mainkey Is Nothing Then
@@ -99,7 +104,9 @@ Public Class Uninstall
                 icon = subkey.GetValue("ProductIcon", "df")
                 IL.Images.Add(icon, MD.geticon(icon))
                 item.ImageKey = icon
+                subkey.Close()
             Next
+            mainkey.Close()
         End If
     End Sub
     Private Sub ButOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButOK.Click
@@ -109,8 +116,10 @@ Public Class Uninstall
             If LV1.SelectedItems.Count > 0 Then
                 Dim item As ListViewItem = LV1.SelectedItems(0)
                 Dim indx As Integer = item.Index
-                MD.openkey(item.SubItems(2).Text).SetValue("DisplayName", TBname.Text)
-                MD.openkey(item.SubItems(2).Text).SetValue("UninstallString", TBcmd.Text)
+                Using key As RegistryKey = MD.openkey(item.SubItems(2).Text)
+                    key.SetValue("DisplayName", TBname.Text)
+                    key.SetValue("UninstallString", TBcmd.Text)
+                End Using
                 item.Text = TBname.Text
                 item.SubItems(1).Text = TBcmd.Text
             End If
@@ -118,7 +127,9 @@ Public Class Uninstall
             If LV2.SelectedItems.Count > 0 Then
                 Dim item As ListViewItem = LV2.SelectedItems(0)
                 Dim indx As Integer = item.Index
-                MD.openkey(item.SubItems(1).Text).SetValue("ProductName", TBname.Text)
+                Using key As RegistryKey = MD.openkey(item.SubItems(1).Text)
+                    key.SetValue("ProductName", TBname.Text)
+                End Using
                 item.Text = TBname.Text
             End If
         End If
