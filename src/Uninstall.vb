@@ -115,7 +115,6 @@ Public Class Uninstall
         If TC.SelectedIndex = 0 Then
             If LV1.SelectedItems.Count > 0 Then
                 Dim item As ListViewItem = LV1.SelectedItems(0)
-                Dim indx As Integer = item.Index
                 Using key As RegistryKey = MD.openkey(item.SubItems(2).Text)
                     key.SetValue("DisplayName", TBname.Text)
                     key.SetValue("UninstallString", TBcmd.Text)
@@ -126,7 +125,6 @@ Public Class Uninstall
         Else
             If LV2.SelectedItems.Count > 0 Then
                 Dim item As ListViewItem = LV2.SelectedItems(0)
-                Dim indx As Integer = item.Index
                 Using key As RegistryKey = MD.openkey(item.SubItems(1).Text)
                     key.SetValue("ProductName", TBname.Text)
                 End Using
